@@ -49,9 +49,9 @@ Module Module1
         bw.RunWorkerAsync()
         Timer1.Interval = 100.0
         Dim filespec As String = My.Application.CommandLineArgs.Item(0)
-        ' A path without ":\" is taken as relative to the executable's folder, not the current
-        ' directory.
-        If filespec.Contains(":\") Then
+        ' A path that is not rooted is taken as relative to the executable's folder, not the
+        ' current directory.
+        If IO.Path.IsPathRooted(filespec) Then
             filespec = My.Application.CommandLineArgs.Item(0)
         Else
             filespec = My.Application.Info.DirectoryPath
@@ -120,7 +120,7 @@ Module Module1
         Next
         If genbat = True Then
             Dim bfil As Integer
-            Dim lastSlashb As Integer = orig.LastIndexOf("\")
+            Dim lastSlashb As Integer = orig.LastIndexOfAny("\/".ToCharArray)
             If Not File.Exists(Mid(orig, 1, lastSlashb) & "\AutoJoin.exe") Then
                 File.Copy(My.Application.Info.DirectoryPath & "\AutoJoin.exe", Mid(orig, 1, lastSlashb) & "\AutoJoin.exe", True)
             End If
@@ -143,7 +143,7 @@ Module Module1
                 Kill(orig & "." & CStr(count))
             End If
         End If
-        MsgBox("Done! Your split files are located at " & Mid(orig, 1, orig.LastIndexOf("\") + 1) & vbNewLine & vbNewLine & "Elapsed time: " & CStr(CInt(t)) & " seconds.", , "Done!")
+        MsgBox("Done! Your split files are located at " & Mid(orig, 1, orig.LastIndexOfAny("\/".ToCharArray) + 1) & vbNewLine & vbNewLine & "Elapsed time: " & CStr(CInt(t)) & " seconds.", , "Done!")
     End Sub
 
 End Module
