@@ -107,8 +107,8 @@ Module Module1
             ' For example, with length 25 and origlen 10, after 20 bytes it reads 5.
             If (readfile.Length - fullb) > (length - origlen) Then
                 databuf = reader.ReadBytes(CInt(length - (readfile.Length - fullb)))
-                leng += readfile.Length
                 readfile.Write(databuf, 0, databuf.Length)
+                leng += readfile.Length
                 readfile.Close()
                 count += 1
                 readfile = New System.IO.FileStream(filespec & "." & CStr(count), IO.FileMode.Create)
@@ -133,7 +133,7 @@ Module Module1
         Console.Clear()
         Console.WriteLine("Splitting file(s) Please wait... 100%")
         Console.Write("Done!")
-        Console.Title = "Done! Average speed was " & (leng + fullb) / (1024 ^ 2) / t & " MB/s"
+        Console.Title = "Done! Average speed was " & (leng + readfile.Length) / (1024 ^ 2) / t & " MB/s"
         readfile.Close()
         dataz.Close()
         ' If the split ends exactly on a piece boundary, the last piece created is empty and is

@@ -1585,10 +1585,12 @@ public class Form1 : Form
             {
                 // The default value of ".0" names the ProgID "0". The next key gives that ProgID
                 // its open command.
-                My.MyProject.Computer.Registry.ClassesRoot.CreateSubKey(".0").SetValue("", "0", Microsoft.Win32.RegistryValueKind.String);
+                using (Microsoft.Win32.RegistryKey key = My.MyProject.Computer.Registry.ClassesRoot.CreateSubKey(".0"))
+                    key.SetValue("", "0", Microsoft.Win32.RegistryValueKind.String);
                 // %l is replaced by the shell with the clicked file's long path. That path is
                 // passed to autojoin.exe without a buffer length argument.
-                My.MyProject.Computer.Registry.ClassesRoot.CreateSubKey(@"0\shell\open\command").SetValue("", Application.StartupPath + @"\autojoin.exe ""%l"" ", Microsoft.Win32.RegistryValueKind.String);
+                using (Microsoft.Win32.RegistryKey key = My.MyProject.Computer.Registry.ClassesRoot.CreateSubKey(@"0\shell\open\command"))
+                    key.SetValue("", Application.StartupPath + @"\autojoin.exe ""%l"" ", Microsoft.Win32.RegistryValueKind.String);
 
                 Interaction.MsgBox("You may now double-click any .0 files to automatically join them!");
 
@@ -1629,18 +1631,14 @@ public class Form1 : Form
             killhasher.Kill();
         }
 
-        // Quotes are removed from each value so that it cannot break the quoted argument list. The
-        // arguments are: the first path, the algorithm name, the second path (may be empty), and a
-        // quoted single space as a fourth argument.
-        Process.Start(My.MyProject.Application.Info.DirectoryPath + @"\hasher.exe", "\"" + TextBox3.Text.Replace("\"", "") + "\" \"" + ComboBox2.Text.Replace("\"", "") + "\" \"" + TextBox4.Text.Replace("\"", "") + "\" \" \"");
         TextBox6.Text = "";
         TextBox5.Text = "Calculating hash...";
         // TextBox6 gets the placeholder only when a second path was entered. It stays empty
         // otherwise, which is how the tick handler knows not to compare.
         if (Operators.CompareString(TextBox4.Text, "", false) != 0)
             TextBox6.Text = "Calculating hash...";
-        // A stale result from an earlier run is removed before polling starts, so it cannot be
-        // mistaken for the new hash. tempstr2 is not cleared here.
+        // Stale results from an earlier run are removed before the hasher starts, so they cannot be
+        // mistaken for the new hashes.
         if (System.IO.File.Exists(tempstr1))
         {
             try
@@ -1652,6 +1650,22 @@ public class Form1 : Form
 
             }
         }
+        if (System.IO.File.Exists(tempstr2))
+        {
+            try
+            {
+                FileSystem.Kill(tempstr2);
+            }
+            catch (Exception)
+            {
+
+            }
+        }
+
+        // Quotes are removed from each value so that it cannot break the quoted argument list. The
+        // arguments are: the first path, the algorithm name, the second path (may be empty), and a
+        // quoted single space as a fourth argument.
+        Process.Start(My.MyProject.Application.Info.DirectoryPath + @"\hasher.exe", "\"" + TextBox3.Text.Replace("\"", "") + "\" \"" + ComboBox2.Text.Replace("\"", "") + "\" \"" + TextBox4.Text.Replace("\"", "") + "\" \" \"");
 
         // 10 ms between ticks. Each tick only checks whether the files exist, except on the ticks
         // that read a result.
@@ -1684,8 +1698,8 @@ public class Form1 : Form
                 t1.Stop();
             }
 
-            // Deletion failures are ignored. The file may still be locked by the writer; if so, it
-            // stays and is read again on the next tick.
+            // Deletion failures are ignored. A file that cannot be deleted stays and is read again
+            // on the next tick.
             try
             {
                 FileSystem.Kill(tempstr1);

@@ -73,7 +73,7 @@ Module Module1
                     length = length + FileLen(thefilename & i)
                 ElseIf i = 0 Then
                     MsgBox("File not found.")
-                    Exit Sub
+                    End
                 Else
                     Exit For
                 End If
@@ -84,7 +84,7 @@ Module Module1
                 length = FileLen(path)
             Catch e
                 MsgBox(e.Message)
-                Exit Sub
+                End
             End Try
         End If
         If My.Application.CommandLineArgs.Count > 1 Then alg = UCase(My.Application.CommandLineArgs(1)) Else alg = "MD5"
@@ -118,7 +118,7 @@ End Select
         ' Every part except the last goes through TransformBlock. A single file gives an upper
         ' bound of 0, so this loop is skipped.
         For i = 0 To UBound(leng) - 1
-            Dim fs As New IO.FileStream(leng(i), FileMode.Open)
+            Dim fs As New IO.FileStream(leng(i), FileMode.Open, FileAccess.Read)
             br = New BinaryReader(fs)
             ' VB's / gives a Double and assigning it to a Long rounds it. For 120,000,000 bytes
             ' that is 2.4, rounded to 2, so the loop reads three slices and the last one comes
@@ -133,7 +133,7 @@ End Select
             br.Close()
             fs.Close()
         Next
-        Dim fs2 As New IO.FileStream(leng(UBound(leng)), FileMode.Open)
+        Dim fs2 As New IO.FileStream(leng(UBound(leng)), FileMode.Open, FileAccess.Read)
         br = New BinaryReader(fs2)
         chunkCount = fs2.Length / testLength
         ' This loop reads chunkCount slices and the final read takes the rest. At 130,000,000
@@ -167,10 +167,14 @@ End Select
         ' With more than three arguments the hash goes to a desktop file with no message. first
         ' stays unchanged, so no comparison is made.
         If My.Application.CommandLineArgs.Count > 3 Then
-            Dim fsm As New FileStream(em, FileMode.Create)
+            ' The hash is written under another name and then renamed, so EZSplit, which polls for
+            ' em, never reads a file that is still being written.
+            Dim fsm As New FileStream(em & ".tmp", FileMode.Create)
             ' Hex digits are ASCII, so the byte count equals sBuilder.Length.
             fsm.Write(Encoding.ASCII.GetBytes(sBuilder.ToString), 0, sBuilder.Length)
             fsm.Close()
+            File.Delete(em)
+            File.Move(em & ".tmp", em)
         ElseIf first = True Then
             firsthash = sBuilder.ToString
             first = False

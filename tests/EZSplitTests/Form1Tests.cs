@@ -102,6 +102,27 @@ public class Form1Tests : IDisposable
     }
 
     [Fact]
+    public void ChecksumButtonShowsTheHashersResultAndNoStaleOne()
+    {
+        string file = Path.Combine(desktop, "data.bin");
+        File.WriteAllText(file, "data");
+        File.WriteAllText(Path.Combine(desktop, "temp12322deleteme.txt"), "stale");
+        form.TextBox3.Text = file;
+        form.ComboBox2.Text = "MD5";
+        Assert.Null(Box(() =>
+        {
+            Call("Button4_Click");
+            for (int i = 0; i < 3000 && form.TextBox5.Text == "Calculating hash..."; i++)
+            {
+                System.Threading.Thread.Sleep(10);
+                Call("t1_Tick");
+            }
+        }));
+        Assert.Equal("8d777f385d3dfec8815d20f7496026dc", form.TextBox5.Text);
+        Assert.Equal("", form.TextBox6.Text);
+    }
+
+    [Fact]
     public void NonNumericPartSizeWarnsAndDropsTheLastCharacter()
     {
         Assert.Equal("Please enter only numbers.", Box(() => form.ComboBox1.Text = "12x"));

@@ -36,10 +36,14 @@ Public Class ProgramsTests
         Return Process.Start(info)
     End Function
 
-    ' Runs a program of the build folder, closes one message box for each title, in order, and
-    ' gives back what the program wrote to the console.
+    ' Runs a program of the build folder and finishes it.
     Private Function Run(exe As String, args As String, ParamArray boxes As String()) As String
-        Dim program = Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exe) & """ " & args)
+        Return Finish(Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, exe) & """ " & args), boxes)
+    End Function
+
+    ' Closes one message box for each title, in order, and gives back what the program wrote to
+    ' the console.
+    Private Function Finish(program As Process, boxes As String()) As String
         Dim output = program.StandardOutput.ReadToEndAsync()
         For Each title In boxes
             Dim closer = Start("timeout", "60 xdotool search --sync --name ""^" & title & "$"" key --window %1 Return")
@@ -119,11 +123,22 @@ Public Class ProgramsTests
         Next
     End Sub
 
+    ' Runs as root: hasher runs as nobody, who may only read the file and the copy of hasher.
     <Fact>
-    Public Sub HasherHashesAPartSetFallsBackToMD5AndReportsAMissingSet()
+    Public Sub HasherHashesAFileTheUserMayOnlyRead()
+        Dim data = MakeFile("data.bin", 100001)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "hasher.exe"), P("hasher.exe"))
+        Dim program = Start("setpriv", "--reuid=nobody --regid=nogroup --clear-groups mono " & Q("hasher.exe") & " " & Q("data.bin"))
+        Assert.Equal(Expected("MD5", data), Finish(program, {"hasher"}).Split(ChrW(10)).Last())
+    End Sub
+
+    <Fact>
+    Public Sub HasherHashesAPartSetFallsBackToMD5AndReportsMissingFiles()
         Dim data = SplitData()
         Assert.Equal(Expected("SHA1", data), Digest("data.bin.0", "SHA1"))
         Assert.Equal(Expected("MD5", data), Digest("data.bin.0", "CRC32", "hasher"))
         Assert.Equal("", Digest("none.bin.0", "MD5", "hasher"))
+        ' A missing first file ends the comparison: the second file is not hashed in its place.
+        Assert.Equal("", Run("hasher.exe", Q("none.bin") & " MD5 " & Q("data.bin.0") & " "" """, "hasher").Split(ChrW(10)).Last())
     End Sub
 End Class
