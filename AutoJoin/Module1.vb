@@ -14,11 +14,11 @@ Module Module1
             MsgBox("File not found.")
             Exit Sub
         End If
-        Dim origlen As Long
+        Dim bufferLength As Long
         If My.Application.CommandLineArgs.Count > 1 Then
-            origlen = CLng(My.Application.CommandLineArgs.Item(1))
+            bufferLength = CLng(My.Application.CommandLineArgs.Item(1))
         Else
-            origlen = 10000000 'the same default as the splitter
+            bufferLength = 10000000 'the same default as the splitter
         End If
         ' The joined file is named like the first part without its ".0". Parts are taken from .0
         ' upward and stop at the first missing number.
@@ -41,12 +41,12 @@ Module Module1
             Dim reader As New BinaryReader(New System.IO.FileStream(filespec & "." & CStr(x), IO.FileMode.Open, IO.FileAccess.Read))
             ' Each part is copied one buffer length at a time. ReadBytes returns an empty array at
             ' the end of the part.
-            Dim databuf As Byte() = reader.ReadBytes(CInt(origlen))
+            Dim databuf As Byte() = reader.ReadBytes(CInt(bufferLength))
             Do While databuf.Length > 0
                 writefile.Write(databuf, 0, databuf.Length)
                 leng += databuf.Length
                 progress(leng, total)
-                databuf = reader.ReadBytes(CInt(origlen))
+                databuf = reader.ReadBytes(CInt(bufferLength))
             Loop
             reader.Close()
         Next

@@ -3,8 +3,8 @@ Imports System.Timers
 Imports System.ComponentModel
 
 Module Module1
-    Dim readfile As System.IO.FileStream
-    Dim dataz As System.IO.FileStream
+    Dim partFile As System.IO.FileStream
+    Dim sourceFile As System.IO.FileStream
     Dim t As Double = 0.0
     Dim pause As Boolean = False
     Private WithEvents Timer1 As New System.Timers.Timer
@@ -15,14 +15,14 @@ Module Module1
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Elapsed
         t += 0.1
     End Sub
-    Sub progress(ByVal leng2 As Long)
+    Sub progress(ByVal leng As Long)
 
         Console.Clear()
-        ' The value leng counts the bytes in finished pieces, and readfile.Length adds the piece
+        ' The value leng counts the bytes in finished pieces, and partFile.Length adds the piece
         ' in progress.
-        Dim percent As Integer = CInt((CDbl(leng2 + readfile.Length) / dataz.Length) * 100)
-        Console.Write("Splitting file(s) Please wait... " & CInt((CDbl(leng2 + readfile.Length) / dataz.Length) * 100) & "%")
-        Console.Title = Math.Round(CDbl(leng2 + readfile.Length) / 1024.0 ^ 2 / t, 2) & " MB/s " & CStr(percent) & "%"
+        Dim percent As Integer = CInt((CDbl(leng + partFile.Length) / sourceFile.Length) * 100)
+        Console.Write("Splitting file(s) Please wait... " & percent & "%")
+        Console.Title = Math.Round(CDbl(leng + partFile.Length) / 1024.0 ^ 2 / t, 2) & " MB/s " & CStr(percent) & "%"
         ' The main loop blocks here between chunks while the background worker holds pause on.
         Do While pause = True
             Threading.Thread.Sleep(100)
@@ -61,17 +61,17 @@ Module Module1
             filespec &= My.Application.CommandLineArgs.Item(0)
         End If
         Dim orig As String = filespec
-        Dim length As Long = CLng(My.Application.CommandLineArgs.Item(1))
+        Dim partSize As Long = CLng(My.Application.CommandLineArgs.Item(1))
 
-        Dim origlen As Long
+        Dim bufferLength As Long
         If My.Application.CommandLineArgs.Count > 2 Then
-            origlen = CLng(My.Application.CommandLineArgs.Item(2))
+            bufferLength = CLng(My.Application.CommandLineArgs.Item(2))
         Else
-            origlen = 10000000 'an arbitrary 10mb for old school floppys
+            bufferLength = 10000000 'an arbitrary 10mb for old school floppys
         End If
         ' The chunk size is capped at the piece size, so a single chunk never spans two pieces.
-        If origlen > length Then
-            origlen = length
+        If bufferLength > partSize Then
+            bufferLength = partSize
         End If
         Dim genbat As Boolean
         If My.Application.CommandLineArgs.Count > 3 Then
@@ -79,8 +79,8 @@ Module Module1
         Else
             genbat = True 'default is on
         End If
-        dataz = New System.IO.FileStream(filespec, IO.FileMode.Open, IO.FileAccess.Read)
-        If CInt(dataz.Length / length) > 500 Then
+        sourceFile = New System.IO.FileStream(filespec, IO.FileMode.Open, IO.FileAccess.Read)
+        If CInt(sourceFile.Length / partSize) > 500 Then
             MsgBox("Don't be rediculous, that would create over 500 files. I won't do it!")
             Exit Sub
         End If
@@ -92,50 +92,51 @@ Module Module1
                 Exit Sub
             End If
         End If
-        readfile = New System.IO.FileStream(filespec & "." & CStr(count), IO.FileMode.Create)
-        Dim fullb As Integer = CInt(readfile.Length)
-        Dim reader As System.IO.BinaryReader = New BinaryReader(dataz)
+        partFile = New System.IO.FileStream(filespec & "." & CStr(count), IO.FileMode.Create)
+        Dim partStart As Integer = CInt(partFile.Length)
+        Dim reader As System.IO.BinaryReader = New BinaryReader(sourceFile)
         Dim databuf As Byte()
-        Dim datasize As Integer
-        datasize = CInt(dataz.Length / (origlen))
+        Dim chunkCount As Integer
+        chunkCount = CInt(sourceFile.Length / (bufferLength))
         Timer1.Start()
-        ' The inclusive bound gives one extra pass after datasize chunks, which picks up the
+        ' The inclusive bound gives one extra pass after chunkCount chunks, which picks up the
         ' remainder. ReadBytes returns an empty array once the source is exhausted.
-        For x As Integer = 0 To datasize
-            ' Once the current piece has grown past length minus origlen, this read takes only
-            ' enough bytes to make the piece exactly length long, then moves on to the next piece.
-            ' For example, with length 25 and origlen 10, after 20 bytes it reads 5.
-            If (readfile.Length - fullb) > (length - origlen) Then
-                databuf = reader.ReadBytes(CInt(length - (readfile.Length - fullb)))
-                readfile.Write(databuf, 0, databuf.Length)
-                leng += readfile.Length
-                readfile.Close()
+        For x As Integer = 0 To chunkCount
+            ' Once the current piece has grown past partSize minus bufferLength, this read takes
+            ' only enough bytes to make the piece exactly partSize long, then moves on to the next
+            ' piece.
+            ' For example, with partSize 25 and bufferLength 10, after 20 bytes it reads 5.
+            If (partFile.Length - partStart) > (partSize - bufferLength) Then
+                databuf = reader.ReadBytes(CInt(partSize - (partFile.Length - partStart)))
+                partFile.Write(databuf, 0, databuf.Length)
+                leng += partFile.Length
+                partFile.Close()
                 count += 1
-                readfile = New System.IO.FileStream(filespec & "." & CStr(count), IO.FileMode.Create)
-                fullb = CInt(readfile.Length)
+                partFile = New System.IO.FileStream(filespec & "." & CStr(count), IO.FileMode.Create)
+                partStart = CInt(partFile.Length)
             End If
-            databuf = reader.ReadBytes(CInt(origlen))
-            readfile.Write(databuf, 0, databuf.Length)
+            databuf = reader.ReadBytes(CInt(bufferLength))
+            partFile.Write(databuf, 0, databuf.Length)
             progress(leng)
         Next
         If genbat = True Then
-            Dim bfil As Integer
-            Dim lastSlashb As Integer = orig.LastIndexOfAny("\/".ToCharArray)
-            If Not File.Exists(Mid(orig, 1, lastSlashb) & "\AutoJoin.exe") Then
-                File.Copy(My.Application.Info.DirectoryPath & "\AutoJoin.exe", Mid(orig, 1, lastSlashb) & "\AutoJoin.exe", True)
+            Dim batFile As Integer
+            Dim lastSlash As Integer = orig.LastIndexOfAny("\/".ToCharArray)
+            If Not File.Exists(Mid(orig, 1, lastSlash) & "\AutoJoin.exe") Then
+                File.Copy(My.Application.Info.DirectoryPath & "\AutoJoin.exe", Mid(orig, 1, lastSlash) & "\AutoJoin.exe", True)
             End If
-            filespec = Mid(orig, 1, lastSlashb + 1) & "Run me to rebuild " & Mid(orig, lastSlashb + 2) & ".bat"
-            bfil = FreeFile()
-            FileOpen(bfil, filespec, OpenMode.Output)
-            PrintLine(bfil, "autojoin.exe " & Chr(34) & Mid(orig, lastSlashb + 2) & ".0" & Chr(34) & " " & CStr(origlen))
-            FileClose(bfil)
+            filespec = Mid(orig, 1, lastSlash + 1) & "Run me to rebuild " & Mid(orig, lastSlash + 2) & ".bat"
+            batFile = FreeFile()
+            FileOpen(batFile, filespec, OpenMode.Output)
+            PrintLine(batFile, "autojoin.exe " & Chr(34) & Mid(orig, lastSlash + 2) & ".0" & Chr(34) & " " & CStr(bufferLength))
+            FileClose(batFile)
         End If
         Console.Clear()
         Console.WriteLine("Splitting file(s) Please wait... 100%")
         Console.Write("Done!")
-        Console.Title = "Done! Average speed was " & (leng + readfile.Length) / (1024 ^ 2) / t & " MB/s"
-        readfile.Close()
-        dataz.Close()
+        Console.Title = "Done! Average speed was " & (leng + partFile.Length) / (1024 ^ 2) / t & " MB/s"
+        partFile.Close()
+        sourceFile.Close()
         ' If the split ends exactly on a piece boundary, the last piece created is empty and is
         ' removed.
         If File.Exists(orig & "." & CStr(count)) Then
