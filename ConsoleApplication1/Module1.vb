@@ -17,10 +17,10 @@ Module Module1
         t = t + 0.1
     End Sub
 
-    Private Sub progress(ByVal leng As Long, ByVal tleng As Long)
+    Private Sub progress(ByVal done As Long, ByVal total As Long)
         Console.Clear()
-        Console.WriteLine("Calculating hash(es), please wait... " & Math.Round((leng / tleng) * 100, 0) & "%")
-        Console.Title = Math.Round(leng / 1048576 / t, 2) & " MB/s " & Math.Round((leng / tleng) * 100, 2) & "%"
+        Console.WriteLine("Calculating hash(es), please wait... " & Math.Round((done / total) * 100, 0) & "%")
+        Console.Title = Math.Round(done / 1048576 / t, 2) & " MB/s " & Math.Round((done / total) * 100, 2) & "%"
         ' While paused, this holds the hashing thread, polling every 100 ms.
         While True
             If pause = False Then Exit While
@@ -48,17 +48,17 @@ Module Module1
         If bw.IsBusy = False Then bw.RunWorkerAsync()
         Timer1.Interval = 100
         Timer1.Start()
-        Dim leng(0) As String
-        Dim length As Long
-        Dim testLength As Long = 50000000
-        Dim b() As Byte
-        Dim hash() As Byte
+        Dim parts(0) As String
+        Dim totalLength As Long
+        Dim sliceLength As Long = 50000000
+        Dim outputBuffer() As Byte
+        Dim digest() As Byte
         Dim br As BinaryReader
         Dim chunkCount As Long
         Dim endings(0) As Integer
-        Dim thefilename As String = Mid(path, 1, path.LastIndexOf(".") + 1)
+        Dim baseName As String = Mid(path, 1, path.LastIndexOf(".") + 1)
         Dim i As Integer
-        Dim leftLength As Long = 0
+        Dim doneLength As Long = 0
         Dim alg As String
         Dim hashprov As Object
         Dim e As Exception
@@ -66,11 +66,11 @@ Module Module1
         ' upward and stop at the first missing number, at most .1000.
         If Right(path, 2) = ".0" Then
             For i = 0 To 1000
-                If File.Exists(thefilename & i) = True Then
-                    ReDim Preserve leng(i)
-                    leng(i) = thefilename & i
+                If File.Exists(baseName & i) = True Then
+                    ReDim Preserve parts(i)
+                    parts(i) = baseName & i
                     ' This is the total size of all parts, used as the progress denominator.
-                    length = length + FileLen(thefilename & i)
+                    totalLength = totalLength + FileLen(baseName & i)
                 ElseIf i = 0 Then
                     MsgBox("File not found.")
                     End
@@ -79,9 +79,9 @@ Module Module1
                 End If
             Next
         Else
-            leng(0) = path
+            parts(0) = path
             Try
-                length = FileLen(path)
+                totalLength = FileLen(path)
             Catch e
                 MsgBox(e.Message)
                 End
@@ -112,69 +112,69 @@ End Select
             MsgBox(ex.Message & " Please try MD5 or SHA1 instead.")
             Exit Sub
         End Try
-        ' ReDim sets the upper bound, so this TransformBlock output buffer holds testLength + 1
+        ' ReDim sets the upper bound, so this TransformBlock output buffer holds sliceLength + 1
         ' bytes, enough for a full slice.
-        ReDim b(testLength)
+        ReDim outputBuffer(sliceLength)
         ' Every part except the last goes through TransformBlock. A single file gives an upper
         ' bound of 0, so this loop is skipped.
-        For i = 0 To UBound(leng) - 1
-            Dim fs As New IO.FileStream(leng(i), FileMode.Open, FileAccess.Read)
+        For i = 0 To UBound(parts) - 1
+            Dim fs As New IO.FileStream(parts(i), FileMode.Open, FileAccess.Read)
             br = New BinaryReader(fs)
             ' VB's / gives a Double and assigning it to a Long rounds it. For 120,000,000 bytes
             ' that is 2.4, rounded to 2, so the loop reads three slices and the last one comes
             ' back short.
-            chunkCount = fs.Length / testLength
+            chunkCount = fs.Length / sliceLength
             For chunk = 0 To chunkCount
-                Dim byteSlice() As Byte = br.ReadBytes(testLength)
-                hashprov.TransformBlock(byteSlice, 0, byteSlice.Length, b, 0)
-                leftLength = leftLength + byteSlice.Length
-                progress(leftLength, length)
+                Dim byteSlice() As Byte = br.ReadBytes(sliceLength)
+                hashprov.TransformBlock(byteSlice, 0, byteSlice.Length, outputBuffer, 0)
+                doneLength = doneLength + byteSlice.Length
+                progress(doneLength, totalLength)
             Next
             br.Close()
             fs.Close()
         Next
-        Dim fs2 As New IO.FileStream(leng(UBound(leng)), FileMode.Open, FileAccess.Read)
+        Dim fs2 As New IO.FileStream(parts(UBound(parts)), FileMode.Open, FileAccess.Read)
         br = New BinaryReader(fs2)
-        chunkCount = fs2.Length / testLength
+        chunkCount = fs2.Length / sliceLength
         ' This loop reads chunkCount slices and the final read takes the rest. At 130,000,000
         ' bytes chunkCount rounds to 3, so the loop reads everything and the final block is empty.
         For chunk = 0 To chunkCount - 1
-            Dim byteSlice() As Byte = br.ReadBytes(testLength)
-            hashprov.TransformBlock(byteSlice, 0, byteSlice.Length, b, 0)
-            leftLength = leftLength + byteSlice.Length
-            progress(leftLength, length)
+            Dim byteSlice() As Byte = br.ReadBytes(sliceLength)
+            hashprov.TransformBlock(byteSlice, 0, byteSlice.Length, outputBuffer, 0)
+            doneLength = doneLength + byteSlice.Length
+            progress(doneLength, totalLength)
         Next
-        Dim byteSliceFinal() As Byte = br.ReadBytes(testLength)
+        Dim byteSliceFinal() As Byte = br.ReadBytes(sliceLength)
         hashprov.TransformFinalBlock(byteSliceFinal, 0, byteSliceFinal.Length)
         progress(1, 1)
         br.Close()
         fs2.Close()
-        hash = hashprov.Hash
+        digest = hashprov.Hash
         Dim sBuilder As New System.Text.StringBuilder()
 
         ' Loop through each byte of the hashed data  
         ' and format each one as a hexadecimal string. 
         Dim i2 As Integer
-        For i2 = 0 To hash.Length - 1
+        For i2 = 0 To digest.Length - 1
             ' Each byte becomes two lowercase hex digits, so an MD5 hash gives 32 characters.
-            sBuilder.Append(hash(i2).ToString("x2"))
+            sBuilder.Append(digest(i2).ToString("x2"))
         Next i2
         Console.Write(sBuilder.ToString())
-        Dim em As String
+        Dim resultFile As String
         ' The second name is used when the first already exists. Main deletes both names before
         ' exiting.
-        If File.Exists(My.Computer.FileSystem.SpecialDirectories.Desktop & "/" & "temp12321deleteme.txt") Then em = My.Computer.FileSystem.SpecialDirectories.Desktop & "/" & "temp12322deleteme.txt" Else em = My.Computer.FileSystem.SpecialDirectories.Desktop & "/" & "temp12321deleteme.txt"
+        If File.Exists(My.Computer.FileSystem.SpecialDirectories.Desktop & "/" & "temp12321deleteme.txt") Then resultFile = My.Computer.FileSystem.SpecialDirectories.Desktop & "/" & "temp12322deleteme.txt" Else resultFile = My.Computer.FileSystem.SpecialDirectories.Desktop & "/" & "temp12321deleteme.txt"
         ' With more than three arguments the hash goes to a desktop file with no message. first
         ' stays unchanged, so no comparison is made.
         If My.Application.CommandLineArgs.Count > 3 Then
             ' The hash is written under another name and then renamed, so EZSplit, which polls for
-            ' em, never reads a file that is still being written.
-            Dim fsm As New FileStream(em & ".tmp", FileMode.Create)
+            ' resultFile, never reads a file that is still being written.
+            Dim resultStream As New FileStream(resultFile & ".tmp", FileMode.Create)
             ' Hex digits are ASCII, so the byte count equals sBuilder.Length.
-            fsm.Write(Encoding.ASCII.GetBytes(sBuilder.ToString), 0, sBuilder.Length)
-            fsm.Close()
-            File.Delete(em)
-            File.Move(em & ".tmp", em)
+            resultStream.Write(Encoding.ASCII.GetBytes(sBuilder.ToString), 0, sBuilder.Length)
+            resultStream.Close()
+            File.Delete(resultFile)
+            File.Move(resultFile & ".tmp", resultFile)
         ElseIf first = True Then
             firsthash = sBuilder.ToString
             first = False
