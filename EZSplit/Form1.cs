@@ -22,12 +22,12 @@ public class Form1 : Form
     {
         bufferlen = 10000000;
         ofd1 = new System.Windows.Forms.OpenFileDialog();
-        t1 = new System.Windows.Forms.Timer();
+        resultTimer = new System.Windows.Forms.Timer();
         // The hasher process hands its results back through these two fixed desktop files. The
         // tick handler reads them and deletes them, so the names must match what hasher.exe
         // writes.
-        tempstr1 = My.MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "/temp12321deleteme.txt";
-        tempstr2 = My.MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "/temp12322deleteme.txt";
+        resultFile1 = My.MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "/temp12321deleteme.txt";
+        resultFile2 = My.MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "/temp12322deleteme.txt";
 
         //This call is required by the designer.
         InitializeComponent();
@@ -276,7 +276,7 @@ public class Form1 : Form
         //
         this.Label1.AutoSize = true;
         this.Label1.BackColor = System.Drawing.Color.Transparent;
-        this.Label1.Font = new System.Drawing.Font("Comic Sans MS", 26.25f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, Conversions.ToByte(0));
+        this.Label1.Font = new System.Drawing.Font("Comic Sans MS", 26.25f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, 0);
         this.Label1.Location = new System.Drawing.Point(65, 18);
         this.Label1.Margin = new System.Windows.Forms.Padding(0);
         this.Label1.Name = "Label1";
@@ -1447,35 +1447,35 @@ public class Form1 : Form
     }
     private System.Windows.Forms.OpenFileDialog _ofd1;
 
-    private System.Windows.Forms.Timer t1
+    private System.Windows.Forms.Timer resultTimer
     {
         [System.Diagnostics.DebuggerNonUserCode()]
         get
         {
-            return _t1;
+            return _resultTimer;
         }
 
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
         [System.Diagnostics.DebuggerNonUserCode()]
         set
         {
-            EventHandler handlerMaster = t1_Tick;
-            if (_t1 != null)
+            EventHandler handlerMaster = resultTimer_Tick;
+            if (_resultTimer != null)
             {
-                _t1.Tick -= handlerMaster;
+                _resultTimer.Tick -= handlerMaster;
             }
 
-            _t1 = value;
-            if (_t1 != null)
+            _resultTimer = value;
+            if (_resultTimer != null)
             {
-                _t1.Tick += handlerMaster;
+                _resultTimer.Tick += handlerMaster;
             }
         }
     }
-    private System.Windows.Forms.Timer _t1;
+    private System.Windows.Forms.Timer _resultTimer;
 
-    private string tempstr1;
-    private string tempstr2;
+    private string resultFile1;
+    private string resultFile2;
 
     /// <summary>
     /// The split runs in the separate autosplit.exe. The arguments are the quoted file path, the
@@ -1486,7 +1486,7 @@ public class Form1 : Form
 
         if (ofd1.ShowDialog() == System.Windows.Forms.DialogResult.OK)
         {
-            Process.Start(My.MyProject.Application.Info.DirectoryPath + @"\autosplit.exe", "\"" + ofd1.FileName + "\" " + Conversions.ToString(split) + " " + Conversions.ToString(bufferlen) + " " + "True");
+            Process.Start(My.MyProject.Application.Info.DirectoryPath + @"\autosplit.exe", "\"" + ofd1.FileName + "\" " + split + " " + bufferlen + " " + "True");
         }
     }
 
@@ -1502,7 +1502,7 @@ public class Form1 : Form
         if (ofd1.ShowDialog() == System.Windows.Forms.DialogResult.OK)
         {
             // autojoin.exe receives the chosen ".0" part and the current buffer length.
-            Process.Start(My.MyProject.Application.Info.DirectoryPath + @"\autojoin.exe", "\"" + ofd1.FileName + "\" " + Conversions.ToString(bufferlen));
+            Process.Start(My.MyProject.Application.Info.DirectoryPath + @"\autojoin.exe", "\"" + ofd1.FileName + "\" " + bufferlen);
         }
 
         ofd1.Filter = "";
@@ -1517,7 +1517,7 @@ public class Form1 : Form
     private void TrackBar1_Scroll(object sender, EventArgs e)
     {
 
-        Label11.Text = Conversions.ToString(TrackBar1.Value);
+        Label11.Text = TrackBar1.Value.ToString();
 
         bufferlen = TrackBar1.Value;
 
@@ -1538,7 +1538,7 @@ public class Form1 : Form
 
         // Empty text leaves split at its previous value (0 until a valid entry is made), with no
         // message.
-        if ((ComboBox1.Text ?? "") != ("" ?? ""))
+        if (ComboBox1.Text != "")
         {
             try
             {
@@ -1551,13 +1551,13 @@ public class Form1 : Form
                 {
                     // MB uses 1048576 bytes. For example, the default "100" MB gives 104857600
                     // bytes.
-                    split = checked((long)Math.Round(Conversions.ToDouble(ComboBox1.Text) * (double)1048576L));
+                    split = checked((long)Math.Round(Conversions.ToDouble(ComboBox1.Text) * 1048576d));
                 }
                 if (RadioButton3.Checked)
                 {
                     // GB uses 1073741824 bytes. For example, 2.5 GB gives 2684354560, which needs
                     // the long type.
-                    split = checked((long)Math.Round(Conversions.ToDouble(ComboBox1.Text) * (double)1073741824L));
+                    split = checked((long)Math.Round(Conversions.ToDouble(ComboBox1.Text) * 1073741824d));
                 }
             }
 
@@ -1627,34 +1627,33 @@ public class Form1 : Form
 
             // Only the first matching process is killed. If more than one is running, the others
             // keep going.
-            System.Diagnostics.Process killhasher = Process.GetProcessesByName("hasher")[0];
-            killhasher.Kill();
+            Process.GetProcessesByName("hasher")[0].Kill();
         }
 
         TextBox6.Text = "";
         TextBox5.Text = "Calculating hash...";
         // TextBox6 gets the placeholder only when a second path was entered. It stays empty
         // otherwise, which is how the tick handler knows not to compare.
-        if (Operators.CompareString(TextBox4.Text, "", false) != 0)
+        if (TextBox4.Text != "")
             TextBox6.Text = "Calculating hash...";
         // Stale results from an earlier run are removed before the hasher starts, so they cannot be
         // mistaken for the new hashes.
-        if (System.IO.File.Exists(tempstr1))
+        if (System.IO.File.Exists(resultFile1))
         {
             try
             {
-                FileSystem.Kill(tempstr1);
+                FileSystem.Kill(resultFile1);
             }
             catch (Exception)
             {
 
             }
         }
-        if (System.IO.File.Exists(tempstr2))
+        if (System.IO.File.Exists(resultFile2))
         {
             try
             {
-                FileSystem.Kill(tempstr2);
+                FileSystem.Kill(resultFile2);
             }
             catch (Exception)
             {
@@ -1669,8 +1668,8 @@ public class Form1 : Form
 
         // 10 ms between ticks. Each tick only checks whether the files exist, except on the ticks
         // that read a result.
-        t1.Interval = 10;
-        t1.Start();
+        resultTimer.Interval = 10;
+        resultTimer.Start();
     }
 
     /// <summary>
@@ -1679,30 +1678,30 @@ public class Form1 : Form
     /// whether TextBox5 still shows the placeholder text, so both slots depend on that exact
     /// string.
     /// </summary>
-    private void t1_Tick(object sender, EventArgs e)
+    private void resultTimer_Tick(object sender, EventArgs e)
     {
-        // tempstr1 is reused for both results. Each one is read, shown and then deleted, so that a
-        // later tick can pick up the next file written under the same name.
-        if (System.IO.File.Exists(tempstr1))
+        // resultFile1 is reused for both results. Each one is read, shown and then deleted, so that
+        // a later tick can pick up the next file written under the same name.
+        if (System.IO.File.Exists(resultFile1))
         {
             // While TextBox5 still holds the placeholder, this result is the first file's hash.
-            // Any later result in tempstr1 goes to TextBox6 and stops the timer.
-            if (Operators.CompareString(TextBox5.Text, "Calculating hash...", false) == 0)
-                TextBox5.Text = System.IO.File.ReadAllText(tempstr1);
+            // Any later result in resultFile1 goes to TextBox6 and stops the timer.
+            if (TextBox5.Text == "Calculating hash...")
+                TextBox5.Text = System.IO.File.ReadAllText(resultFile1);
             else
             {
-                TextBox6.Text = System.IO.File.ReadAllText(tempstr1);
+                TextBox6.Text = System.IO.File.ReadAllText(resultFile1);
                 // Stopping here ends polling after the second result even if the comparison below
-                // never runs. With a single file, the timer keeps running until a second tempstr1
-                // appears.
-                t1.Stop();
+                // never runs. With a single file, the timer keeps running until a second
+                // resultFile1 appears.
+                resultTimer.Stop();
             }
 
             // Deletion failures are ignored. A file that cannot be deleted stays and is read again
             // on the next tick.
             try
             {
-                FileSystem.Kill(tempstr1);
+                FileSystem.Kill(resultFile1);
             }
             catch (Exception)
             {
@@ -1710,13 +1709,13 @@ public class Form1 : Form
             }
         }
 
-        // A result in tempstr2 always goes to TextBox6, whatever TextBox5 shows.
-        if (System.IO.File.Exists(tempstr2))
+        // A result in resultFile2 always goes to TextBox6, whatever TextBox5 shows.
+        if (System.IO.File.Exists(resultFile2))
         {
-            TextBox6.Text = System.IO.File.ReadAllText(tempstr2);
+            TextBox6.Text = System.IO.File.ReadAllText(resultFile2);
             try
             {
-                FileSystem.Kill(tempstr2);
+                FileSystem.Kill(resultFile2);
             }
             catch (Exception)
             {
@@ -1726,18 +1725,18 @@ public class Form1 : Form
 
         // The comparison runs only once both boxes hold a result. TextBox6 being empty means no
         // second file was given, so no comparison is made.
-        if (Operators.CompareString(TextBox5.Text, "Calculating hash...", false) != 0)
+        if (TextBox5.Text != "Calculating hash...")
         {
-            if (Operators.CompareString(TextBox6.Text, "Calculating hash...", false) != 0)
+            if (TextBox6.Text != "Calculating hash...")
             {
-                if (Operators.CompareString(TextBox6.Text, "", false) != 0)
+                if (TextBox6.Text != "")
                 {
                     // Stopping first means the message box cannot be raised again by further ticks
                     // while it is open.
-                    t1.Stop();
+                    resultTimer.Stop();
                     // This is an ordinal, case-sensitive text comparison of the two result
                     // strings, including any trailing whitespace or newlines in the files.
-                    if (Operators.CompareString(TextBox5.Text, TextBox6.Text, false) == 0)
+                    if (TextBox5.Text == TextBox6.Text)
                         Interaction.MsgBox("Files are identical!");
                     else
                     {

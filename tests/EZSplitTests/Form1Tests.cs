@@ -87,17 +87,17 @@ public class Form1Tests : IDisposable
         string first = Path.Combine(desktop, "temp12321deleteme.txt");
         form.TextBox5.Text = form.TextBox6.Text = "Calculating hash...";
         File.WriteAllText(first, "aaa");
-        Call("t1_Tick");
+        Call("resultTimer_Tick");
         Assert.Equal("aaa", form.TextBox5.Text);
         Assert.False(File.Exists(first));
         File.WriteAllText(first, "bbb");
-        Assert.Equal("Files are not the same.", Box(() => Call("t1_Tick")));
+        Assert.Equal("Files are not the same.", Box(() => Call("resultTimer_Tick")));
         Assert.Equal("bbb", form.TextBox6.Text);
 
         form.TextBox5.Text = form.TextBox6.Text = "Calculating hash...";
         File.WriteAllText(first, "ccc");
         File.WriteAllText(Path.Combine(desktop, "temp12322deleteme.txt"), "ccc");
-        Assert.Equal("Files are identical!", Box(() => Call("t1_Tick")));
+        Assert.Equal("Files are identical!", Box(() => Call("resultTimer_Tick")));
         Assert.Equal("ccc", form.TextBox6.Text);
     }
 
@@ -115,7 +115,7 @@ public class Form1Tests : IDisposable
             for (int i = 0; i < 3000 && form.TextBox5.Text == "Calculating hash..."; i++)
             {
                 System.Threading.Thread.Sleep(10);
-                Call("t1_Tick");
+                Call("resultTimer_Tick");
             }
         }));
         Assert.Equal("8d777f385d3dfec8815d20f7496026dc", form.TextBox5.Text);
