@@ -18,12 +18,12 @@ Public Class ProgramsTests
         Directory.Delete(dir, True)
     End Sub
 
-    Private Function P(name As String) As String
+    Private Function PathOf(name As String) As String
         Return Path.Combine(dir, name)
     End Function
 
-    Private Function Q(name As String) As String
-        Return """" & P(name) & """"
+    Private Function QuotedPathOf(name As String) As String
+        Return """" & PathOf(name) & """"
     End Function
 
     Private Function Start(file As String, args As String) As Process
@@ -58,21 +58,21 @@ Public Class ProgramsTests
         Dim data(size - 1) As Byte
         Dim random As New Random(size)
         random.NextBytes(data)
-        File.WriteAllBytes(P(name), data)
+        File.WriteAllBytes(PathOf(name), data)
         Return data
     End Function
 
     ' Splits a made 100,001-byte data.bin into parts of 25,000 bytes and removes it.
     Private Function SplitData() As Byte()
         Dim data = MakeFile("data.bin", 100001)
-        Run("autosplit.exe", Q("data.bin") & " 25000 10000 True", "Done!")
-        File.Delete(P("data.bin"))
+        Run("autosplit.exe", QuotedPathOf("data.bin") & " 25000 10000 True", "Done!")
+        File.Delete(PathOf("data.bin"))
         Return data
     End Function
 
     ' The four-argument form that EZSplit starts; the digest is the console's last line.
     Private Function Digest(file As String, alg As String, ParamArray boxes As String()) As String
-        Return Run("hasher.exe", Q(file) & " """ & alg & """ """" "" """, boxes).Split(ChrW(10)).Last()
+        Return Run("hasher.exe", QuotedPathOf(file) & " """ & alg & """ """" "" """, boxes).Split(ChrW(10)).Last()
     End Function
 
     Private Function Expected(alg As String, data As Byte()) As String
@@ -82,37 +82,37 @@ Public Class ProgramsTests
     <Fact>
     Public Sub AutosplitWritesPartsBatchFileAndJoiner()
         Dim data = SplitData()
-        Dim parts = Enumerable.Range(0, 5).Select(Function(i) File.ReadAllBytes(P("data.bin." & i))).ToArray()
+        Dim parts = Enumerable.Range(0, 5).Select(Function(i) File.ReadAllBytes(PathOf("data.bin." & i))).ToArray()
         Assert.Equal({25000, 25000, 25000, 25000, 1}, parts.Select(Function(part) part.Length))
         Assert.Equal(data, parts.SelectMany(Function(part) part))
-        Assert.False(File.Exists(P("data.bin.5")))
-        Assert.Equal("autojoin.exe ""data.bin.0"" 10000", File.ReadAllText(P("Run me to rebuild data.bin.bat")).TrimEnd())
-        Assert.True(File.Exists(P("AutoJoin.exe")))
+        Assert.False(File.Exists(PathOf("data.bin.5")))
+        Assert.Equal("autojoin.exe ""data.bin.0"" 10000", File.ReadAllText(PathOf("Run me to rebuild data.bin.bat")).TrimEnd())
+        Assert.True(File.Exists(PathOf("AutoJoin.exe")))
     End Sub
 
     <Fact>
     Public Sub AutosplitLeavesNoEmptyLastPartAndRefusesOver500Parts()
         MakeFile("even.bin", 100000)
-        Run("autosplit.exe", Q("even.bin") & " 25000 10000 False", "Done!")
-        Assert.Equal(25000, New FileInfo(P("even.bin.3")).Length)
-        Assert.False(File.Exists(P("even.bin.4")))
+        Run("autosplit.exe", QuotedPathOf("even.bin") & " 25000 10000 False", "Done!")
+        Assert.Equal(25000, New FileInfo(PathOf("even.bin.3")).Length)
+        Assert.False(File.Exists(PathOf("even.bin.4")))
         MakeFile("many.bin", 100001)
-        Run("autosplit.exe", Q("many.bin") & " 100", "autosplit")
-        Assert.False(File.Exists(P("many.bin.0")))
+        Run("autosplit.exe", QuotedPathOf("many.bin") & " 100", "autosplit")
+        Assert.False(File.Exists(PathOf("many.bin.0")))
     End Sub
 
     <Fact>
     Public Sub AutojoinRebuildsTheSplitFile()
         Dim data = SplitData()
-        Run("autojoin.exe", Q("data.bin.0") & " 10000", "Done!")
-        Assert.Equal(data, File.ReadAllBytes(P("data.bin")))
+        Run("autojoin.exe", QuotedPathOf("data.bin.0") & " 10000", "Done!")
+        Assert.Equal(data, File.ReadAllBytes(PathOf("data.bin")))
     End Sub
 
     <Fact>
     Public Sub AutojoinWithoutBufferLengthUsesTheDefault()
         Dim data = SplitData()
-        Run("autojoin.exe", Q("data.bin.0"), "Done!")
-        Assert.Equal(data, File.ReadAllBytes(P("data.bin")))
+        Run("autojoin.exe", QuotedPathOf("data.bin.0"), "Done!")
+        Assert.Equal(data, File.ReadAllBytes(PathOf("data.bin")))
     End Sub
 
     <Fact>
@@ -127,8 +127,8 @@ Public Class ProgramsTests
     <Fact>
     Public Sub HasherHashesAFileTheUserMayOnlyRead()
         Dim data = MakeFile("data.bin", 100001)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "hasher.exe"), P("hasher.exe"))
-        Dim program = Start("setpriv", "--reuid=nobody --regid=nogroup --clear-groups mono " & Q("hasher.exe") & " " & Q("data.bin"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "hasher.exe"), PathOf("hasher.exe"))
+        Dim program = Start("setpriv", "--reuid=nobody --regid=nogroup --clear-groups mono " & QuotedPathOf("hasher.exe") & " " & QuotedPathOf("data.bin"))
         Assert.Equal(Expected("MD5", data), Finish(program, {"hasher"}).Split(ChrW(10)).Last())
     End Sub
 
@@ -139,6 +139,6 @@ Public Class ProgramsTests
         Assert.Equal(Expected("MD5", data), Digest("data.bin.0", "CRC32", "hasher"))
         Assert.Equal("", Digest("none.bin.0", "MD5", "hasher"))
         ' A missing first file ends the comparison: the second file is not hashed in its place.
-        Assert.Equal("", Run("hasher.exe", Q("none.bin") & " MD5 " & Q("data.bin.0") & " "" """, "hasher").Split(ChrW(10)).Last())
+        Assert.Equal("", Run("hasher.exe", QuotedPathOf("none.bin") & " MD5 " & QuotedPathOf("data.bin.0") & " "" """, "hasher").Split(ChrW(10)).Last())
     End Sub
 End Class
