@@ -104,8 +104,7 @@ Module Module1
         For x As Integer = 0 To chunkCount
             ' Once the current piece has grown past partSize minus bufferLength, this read takes
             ' only enough bytes to make the piece exactly partSize long, then moves on to the next
-            ' piece.
-            ' For example, with partSize 25 and bufferLength 10, after 20 bytes it reads 5.
+            ' piece. For example, with partSize 25 and bufferLength 10, after 20 bytes it reads 5.
             If (partFile.Length - partStart) > (partSize - bufferLength) Then
                 databuf = reader.ReadBytes(CInt(partSize - (partFile.Length - partStart)))
                 partFile.Write(databuf, 0, databuf.Length)
